@@ -508,9 +508,9 @@ Partial Public Class Form1
 
         Dim myTmp1 As Integer
         myTmp1 = w.settings.volume
-        ' Rounds the volume to the nearest ten before stepping down. For example, 47 gives
-        ' CInt(5.2) = 5, so 50, and the new volume is 40. At 0 the volume stays put.
-        myTmp1 = CInt((myTmp1 + 5) / 10) * 10
+        ' Rounds the volume up to a ten before stepping down. For example, 47 gives 50, and the
+        ' new volume is 40. At 0 the volume stays put.
+        myTmp1 = Math.Ceiling(myTmp1 / 10) * 10
         If myTmp1 <= 0 Then Exit Sub
 
         w.settings.volume = myTmp1 - 10
@@ -535,9 +535,9 @@ Partial Public Class Form1
 
         Dim myTmp1 As Integer
         myTmp1 = w.settings.volume
-        ' Same rounding as the minus button. For example, 88 gives CInt(9.3) = 9, so 90, and the
-        ' new volume is 100. 93 rounds to 100, which stops the step below.
-        myTmp1 = CInt((myTmp1 + 5) / 10) * 10
+        ' Same rounding as the minus button. For example, 88 gives 90, and the new volume is 100.
+        ' 93 rounds to 100, which stops the step below.
+        myTmp1 = Math.Ceiling(myTmp1 / 10) * 10
 
         If myTmp1 >= 99 Then Exit Sub
 
