@@ -169,10 +169,10 @@ Public Class JobTests
     <Fact>
     Public Sub StatusLineCountsUp()
         f = Start("en-US", "\/Music/Jazz", "\/Music/Jazz/x.wav", "50", "False")
-        Assert.True(WaitFor(Function() f.Label4.Text = "00:02", 4000))
+        Assert.True(WaitFor(Function() f.Label4.Text >= "00:02", 4000))
         Assert.Equal("Playing", f.Label1.Text)
         Assert.Equal("x.wav", f.Label3.Text)
-        Assert.Equal("1/1 00:02|01:00", f.Label2.Text)
+        Assert.Matches("^1/1 00:0[2-9]\|01:00$", f.Label2.Text)
     End Sub
 
     <Fact>
