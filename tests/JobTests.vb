@@ -2,14 +2,9 @@
 
 ' One test for each job of the program, through Form1.
 Public Class JobTests
-    Implements IDisposable
+    Inherits FormTests
 
     Const Rock As String = "\/Music/Rock"
-    Private f As Car_MP3_Player.Form1
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then Finish(f)
-    End Sub
 
     <Fact>
     Public Sub StartBringsBackTheIniAndPlaysTheLastTrack()

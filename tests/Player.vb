@@ -82,3 +82,14 @@ Module Player
         Return True
     End Function
 End Module
+
+' Each test starts its own window in f, which is closed after it.
+Public MustInherit Class FormTests
+    Implements IDisposable
+
+    Protected f As Car_MP3_Player.Form1
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If f IsNot Nothing Then Finish(f)
+    End Sub
+End Class

@@ -1,12 +1,6 @@
 ' The rules that the jobs rest on.
 Public Class RuleTests
-    Implements IDisposable
-
-    Private f As Car_MP3_Player.Form1
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then Finish(f)
-    End Sub
+    Inherits FormTests
 
     <Fact>
     Public Sub PathsTakeBothSeparatorsTheRootAndATrailingSeparator()
