@@ -121,7 +121,7 @@ Partial Public Class Form1
         ' Playback resumes only if the last file still exists. verz is set first so playlistx
         ' scans that file's folder.
         If File.Exists(dropfile) = True Then
-            verz = targetDirectory
+            verz = verz10(dropfile)
             playlistx()
             w.URL = dropfile
             w.controls.play()
@@ -322,6 +322,8 @@ Partial Public Class Form1
         Dim mp3File1 As String
 
         Dim gg = Directory.Exists(pathx)
+        ' A folder that is gone lists no subfolders.
+        maxx = 0
         If gg = False Then Exit Sub
         Dim files1() As String = Directory.GetDirectories(pathx, "*.*")
         Dim a = 0
@@ -578,8 +580,9 @@ Partial Public Class Form1
         z = CInt(w.controls.currentItem.duration)
 
         ' Runs once per 1000 ms tick. It moves to the next track when the whole-second position is
-        ' within 4 seconds of the rounded duration.
-        If y >= z - 4 Then
+        ' within 4 seconds of the rounded duration. A duration of 0, while nothing is loaded or a
+        ' file is still opening, does not move on.
+        If z > 0 AndAlso y >= z - 4 Then
             If MenuItem9.Checked = False Then
                 'normal
                 pp = pp + 1

@@ -24,6 +24,11 @@ Public Class JobTests
         Dim key = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Torvirel\Car MP3 Player.Net")
         Assert.Equal(Car_MP3_Player.apath() & "car mp3 player.exe", key.GetValue("Path"))
         Assert.Equal("1.3", key.GetValue("Version"))
+        ' The playlist is the last track's folder, also where the list was last browsed elsewhere.
+        Finish(f)
+        f = Start("de-DE", "\/Music/Jazz", Rock & "/02 b.wav", "30", "True")
+        Assert.Equal(3, Car_MP3_Player.maxp)
+        Assert.Equal(Rock & "/02 b.wav", Car_MP3_Player.playlist(Car_MP3_Player.pp))
     End Sub
 
     <Fact>
@@ -177,6 +182,13 @@ Public Class JobTests
         Assert.True(WaitFor(Function() Wmp(f).URL <> Rock & "/03 c.wav", 4000))
         Assert.Equal(following, Wmp(f).URL)
         Assert.Equal("Playing", Wmp(f).status)
+        ' A track whose length reads 0, as while it is still opening, is not skipped.
+        Finish(f)
+        Directory.CreateDirectory(Root & "/Opening")
+        File.WriteAllText(Root & "/Opening/a.mp3", "") : File.WriteAllText(Root & "/Opening/b.mp3", "")
+        f = Start("en-US", "\/Opening", "\/Opening/a.mp3", "50", "False")
+        Directory.Delete(Root & "/Opening", True)
+        Assert.False(WaitFor(Function() Wmp(f).URL <> "\/Opening/a.mp3", 2500))
     End Sub
 
     <DllImport("coredll")>
