@@ -121,7 +121,7 @@ Partial Public Class Form1
         ' Playback resumes only if the last file still exists. verz is set first so playlistx
         ' scans that file's folder.
         If File.Exists(dropfile) = True Then
-            verz = verz10(dropfile)
+            verz = parentFolder(dropfile)
             playlistx()
             w.URL = dropfile
             w.controls.play()
@@ -211,7 +211,7 @@ Partial Public Class Form1
 
             If b = ".." Then
                 'cdUp
-                olddir = dropVerz(verz10(lastdir))
+                olddir = dropVerz(parentFolder(lastdir))
                 lastdir = olddir
             Else
                 'cdDown
@@ -244,7 +244,7 @@ Partial Public Class Form1
             Geraet = "My " & "Pocket PC"
         End If
 
-        ListView1.Columns(0).Text = verz11(lastdir)
+        ListView1.Columns(0).Text = folderName(lastdir)
 
         Dim lvi5 As System.Windows.Forms.ListViewItem = _
            New System.Windows.Forms.ListViewItem()
@@ -293,7 +293,7 @@ Partial Public Class Form1
             If lastdir = "\" Then
                 dirp.Text = startfolder(a)
             Else
-                dirp.Text = verz11(startfolder(a))
+                dirp.Text = folderName(startfolder(a))
             End If
 
             dirp.ImageIndex = myImg
@@ -343,7 +343,7 @@ Partial Public Class Form1
             targetDirectory = "\"
         End If
 
-        verz = DropVerz(target)
+        verz = dropVerz(target)
 
         Label3.Text = target
         Refresh()
@@ -361,7 +361,7 @@ Partial Public Class Form1
 
             ListView1.Items.Add(dirp)
 
-            Dim d3 As String = LCase(datei3(mp3File3))
+            Dim d3 As String = LCase(fileExtension(mp3File3))
 
             ' This extension list must stay equal to the one in playlistx. Otherwise a file listed
             ' as playable would be missing from the playlist.
@@ -378,7 +378,7 @@ Partial Public Class Form1
                 dirp.ImageIndex = 3
             End If
 
-            dirp.Text = datei12(mp3File3)
+            dirp.Text = fileName(mp3File3)
 
         Next mp3File3
 
@@ -400,7 +400,7 @@ Partial Public Class Form1
 
         For Each mp3File4 In files4
 
-            d3 = LCase(datei3(mp3File4))
+            d3 = LCase(fileExtension(mp3File4))
 
             If d3 = "mp3" _
                    OrElse d3 = "wma" _
@@ -568,7 +568,7 @@ Partial Public Class Form1
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         On Error Resume Next
         Label1.Text = w.status
-        Label3.Text = datei12(dropfile)
+        Label3.Text = fileName(dropfile)
         ' pp is zero-based, so it is shown plus one, for example "3/12".
         Label2.Text = pp + 1 & "/" & maxp & " " & w.controls.currentPositionString & "|" & w.controls.currentItem.durationString
         Label4.Text = w.controls.currentPositionString

@@ -58,24 +58,24 @@ Module Module1
     End Function
 
     ' The file's name with its extension.
-    Function datei12(ByVal pathx As String) As String
+    Function fileName(ByVal pathx As String) As String
         Return Mid(pathx, lastSep(pathx) + 1)
     End Function
 
     ' The extension, without its dot.
-    Function datei3(ByVal pathx As String) As String
-        Dim name As String = datei12(pathx)
+    Function fileExtension(ByVal pathx As String) As String
+        Dim name As String = fileName(pathx)
         If InStr(name, ".") = 0 Then Return ""
         Return Mid(name, InStrRev(name, ".") + 1)
     End Function
 
     ' The last folder's name.
-    Function verz11(ByVal pathx As String) As String
-        Return datei12(noSep(pathx))
+    Function folderName(ByVal pathx As String) As String
+        Return fileName(noSep(pathx))
     End Function
 
     ' The parent folder; the root "\" under the root's folders.
-    Function verz10(ByVal pathx As String) As String
+    Function parentFolder(ByVal pathx As String) As String
         pathx = noSep(pathx)
         If lastSep(pathx) <= 1 Then Return "\"
         Return Left(pathx, lastSep(pathx) - 1)
