@@ -319,21 +319,20 @@ Partial Public Class Form1
             End If
         End If
 
-        Dim mp3File1 As String
+        Dim folder As String
 
-        Dim gg = Directory.Exists(pathx)
         ' A folder that is gone lists no subfolders.
         maxx = 0
-        If gg = False Then Exit Sub
-        Dim files1() As String = Directory.GetDirectories(pathx, "*.*")
+        If Directory.Exists(pathx) = False Then Exit Sub
+        Dim folders() As String = Directory.GetDirectories(pathx, "*.*")
         Dim a = 0
-        For Each mp3File1 In files1
+        For Each folder In folders
             a = a + 1
             ' startfolder is filled from index 1, which matches the 1 To maxx loop in LoadTree.
             ' Mid from position 2 drops the first character of each path.
             ReDim Preserve startfolder(a)
-            startfolder(a) = Mid(mp3File1, 2, 255)
-        Next mp3File1
+            startfolder(a) = Mid(folder, 2, 255)
+        Next folder
         maxx = a
     End Sub
 
@@ -349,19 +348,16 @@ Partial Public Class Form1
         Refresh()
         mouse(11)
 
-        Dim mp3File3
-        Dim files3() As String = Directory.GetFiles(target, "*.*")
+        Dim filePath As String
+        Dim files() As String = Directory.GetFiles(target, "*.*")
 
-        Dim q = 0
-        For Each mp3File3 In files3
-            q = q + 1
-
+        For Each filePath In files
             Dim dirp As System.Windows.Forms.ListViewItem
             dirp = New System.Windows.Forms.ListViewItem()
 
             ListView1.Items.Add(dirp)
 
-            Dim d3 As String = LCase(fileExtension(mp3File3))
+            Dim d3 As String = LCase(fileExtension(filePath))
 
             ' This extension list must stay equal to the one in playlistx. Otherwise a file listed
             ' as playable would be missing from the playlist.
@@ -378,9 +374,9 @@ Partial Public Class Form1
                 dirp.ImageIndex = 3
             End If
 
-            dirp.Text = fileName(mp3File3)
+            dirp.Text = fileName(filePath)
 
-        Next mp3File3
+        Next filePath
 
         mouse(0)
 
@@ -390,17 +386,17 @@ Partial Public Class Form1
 
         mouse(11)
 
-        Dim mp3File4 As String
+        Dim filePath As String
         Dim d3 As String
         Dim q
 
-        Dim files4() As String = Directory.GetFiles(verz, "*.*")
+        Dim files() As String = Directory.GetFiles(verz, "*.*")
         q = 0
         ReDim playlist(0)
 
-        For Each mp3File4 In files4
+        For Each filePath In files
 
-            d3 = LCase(fileExtension(mp3File4))
+            d3 = LCase(fileExtension(filePath))
 
             If d3 = "mp3" _
                    OrElse d3 = "wma" _
@@ -415,16 +411,16 @@ Partial Public Class Form1
                 ' The array gets q+1 slots, but only indexes 0 to q-1 are filled. The playable
                 ' count is kept in maxp, not in the array length.
                 ReDim Preserve playlist(q)
-                playlist(q - 1) = mp3File4
+                playlist(q - 1) = filePath
 
                 ' The comparison ignores case. If the saved file is not among the audio files, pp
                 ' keeps its earlier value.
-                If LCase(mp3File4) = LCase(dropfile) Then
+                If LCase(filePath) = LCase(dropfile) Then
                     pp = q - 1
                 End If
 
             End If
-        Next mp3File4
+        Next filePath
 
         maxp = q
 
