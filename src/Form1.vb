@@ -101,12 +101,10 @@ Partial Public Class Form1
         On Error Resume Next
 
         Pfad = apath()
-        Dim myvar As Object
-        myvar = Pfad & "MP3 Player.ini"
 
         ' The lines are read in the order speichern writes them: folder, file, volume, shuffle
         ' flag. The shuffle flag comes back from the "True" or "False" text that was written.
-        Dim reader As StreamReader = File.OpenText(CStr(myvar))
+        Dim reader As StreamReader = File.OpenText(Pfad & "MP3 Player.ini")
         targetDirectory = reader.ReadLine
         dropfile = reader.ReadLine
         w.settings.volume = reader.ReadLine
@@ -138,10 +136,8 @@ Partial Public Class Form1
         On Error Resume Next
 
         Pfad = apath()
-        Dim myvar As Object
-        myvar = Pfad & "MP3 Player.ini"
 
-        Dim writer As StreamWriter = File.CreateText(CStr(myvar))
+        Dim writer As StreamWriter = File.CreateText(Pfad & "MP3 Player.ini")
         writer.WriteLine(targetDirectory)
         writer.WriteLine(dropfile)
         writer.WriteLine(w.settings.volume)
@@ -275,16 +271,14 @@ Partial Public Class Form1
         End If
 
         Dim dirp As System.Windows.Forms.ListViewItem
-        Dim myImg, myImg1
+        Dim myImg
 
         'directories
         For a = 1 To maxx
             If DriveExist(startfolder(a)) = True Then
                 myImg = 2
-                myImg1 = 2
             Else
                 myImg = 1
-                myImg1 = 1
             End If
 
 
