@@ -498,14 +498,14 @@ Partial Public Class Form1
         'vko -
         On Error Resume Next
 
-        Dim myTmp1 As Integer
-        myTmp1 = w.settings.volume
+        Dim volume As Integer
+        volume = w.settings.volume
         ' Rounds the volume up to a ten before stepping down. For example, 47 gives 50, and the
         ' new volume is 40. At 0 the volume stays put.
-        myTmp1 = Math.Ceiling(myTmp1 / 10) * 10
-        If myTmp1 <= 0 Then Exit Sub
+        volume = Math.Ceiling(volume / 10) * 10
+        If volume <= 0 Then Exit Sub
 
-        w.settings.volume = myTmp1 - 10
+        w.settings.volume = volume - 10
 
         Timer1.Enabled = False
 
@@ -525,15 +525,15 @@ Partial Public Class Form1
         'vkoo +
         On Error Resume Next
 
-        Dim myTmp1 As Integer
-        myTmp1 = w.settings.volume
+        Dim volume As Integer
+        volume = w.settings.volume
         ' Same rounding as the minus button. For example, 88 gives 90, and the new volume is 100.
         ' 93 rounds to 100, which stops the step below.
-        myTmp1 = Math.Ceiling(myTmp1 / 10) * 10
+        volume = Math.Ceiling(volume / 10) * 10
 
-        If myTmp1 >= 99 Then Exit Sub
+        If volume >= 99 Then Exit Sub
 
-        w.settings.volume = myTmp1 + 10
+        w.settings.volume = volume + 10
 
         ' Label1 is overwritten with the player status on every tick. Restarting the timer keeps
         ' the volume text visible for a full 1000 ms interval.
@@ -564,15 +564,15 @@ Partial Public Class Form1
         Label4.Text = w.controls.currentPositionString
 
         'automatisches next
-        Dim y
-        y = CInt(w.controls.currentPosition)
-        Dim z
-        z = CInt(w.controls.currentItem.duration)
+        Dim position
+        position = CInt(w.controls.currentPosition)
+        Dim duration
+        duration = CInt(w.controls.currentItem.duration)
 
         ' Runs once per 1000 ms tick. It moves to the next track when the whole-second position is
         ' within 4 seconds of the rounded duration. A duration of 0, while nothing is loaded or a
         ' file is still opening, does not move on.
-        If z > 0 AndAlso y >= z - 4 Then
+        If duration > 0 AndAlso position >= duration - 4 Then
             If MenuItem9.Checked = False Then
                 'normal
                 pp = pp + 1
