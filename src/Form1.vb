@@ -346,10 +346,10 @@ Partial Public Class Form1
         Dim files() As String = Directory.GetFiles(target, "*.*")
 
         For Each filePath In files
-            Dim dirp As System.Windows.Forms.ListViewItem
-            dirp = New System.Windows.Forms.ListViewItem()
+            Dim fileItem As System.Windows.Forms.ListViewItem
+            fileItem = New System.Windows.Forms.ListViewItem()
 
-            ListView1.Items.Add(dirp)
+            ListView1.Items.Add(fileItem)
 
             Dim d3 As String = LCase(fileExtension(filePath))
 
@@ -363,12 +363,12 @@ Partial Public Class Form1
             OrElse d3 = "wav" _
             OrElse d3 = "mid" _
             Then
-                dirp.ImageIndex = 4
+                fileItem.ImageIndex = 4
             Else
-                dirp.ImageIndex = 3
+                fileItem.ImageIndex = 3
             End If
 
-            dirp.Text = fileName(filePath)
+            fileItem.Text = fileName(filePath)
 
         Next filePath
 
