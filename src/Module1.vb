@@ -8,7 +8,7 @@ Module Module1
     Public startfolder() As String
     Public playlist() As String
 
-    ' PLACEHOLDERS: the maker's real addresses are not in the files.
+    ' The maker's real addresses are not in the files; these are placeholders.
     Const mailAddress As String = "info@torvirel.example"
     Const webPage As String = "http://www.torvirel.example/"
 
